@@ -1,20 +1,25 @@
 Imports System.IO
 Imports System.Reflection
+Imports Rireki_keeper
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Base of every test: a fresh working folder holding copies of the shipped files, and a watcher
-''' that answers each message box as a user would, noting its title and text.
+''' that answers each message box and dialog as a user would, noting what it said.
 ''' </summary>
 Public MustInherit Class FormTest
     Implements IDisposable
 
+    Protected Const DataFile As String = "鑑賞履歴.rirekik13dat"
+    Protected Shared ReadOnly ShiftJis As Text.Encoding = Text.Encoding.GetEncoding(932)
     Protected ReadOnly Folder As String
     ''' <summary>"title|text" of every message box shown, in order.</summary>
     Protected ReadOnly Messages As New List(Of String)
-    ''' <summary>The button the next message boxes are answered with.</summary>
+    ''' <summary>The button that message boxes and the print dialog are answered with.</summary>
     Protected Answer As DialogResult = DialogResult.OK
+    ''' <summary>The path that a file dialog is given; Nothing answers it with Cancel.</summary>
+    Protected Chosen As String
     Private ReadOnly Answered As New HashSet(Of Form)
     Private ReadOnly Watcher As New Timer With {.Interval = 50}
 
@@ -31,17 +36,32 @@ Public MustInherit Class FormTest
 
     Private Sub AnswerBoxes(sender As Object, e As EventArgs)
         For Each box In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not box.Visible Then Continue For
             If box.GetType().Name = "MessageBoxForm" AndAlso Answered.Add(box) Then
                 Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
                 Messages.Add(box.Text & "|" & CStr(text))
                 box.DialogResult = Answer
+            ElseIf box.GetType().Name = "DialogForm" AndAlso Answered.Add(box) Then
+                Dim open = Controls(box).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
+                If open Is Nothing Then
+                    box.DialogResult = Answer
+                ElseIf Chosen Is Nothing Then
+                    box.DialogResult = DialogResult.Cancel
+                Else
+                    Controls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Chosen
+                    open.PerformClick()
+                End If
             End If
         Next
     End Sub
 
+    Private Shared Function Controls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
+    End Function
+
     ''' <summary>Starts the main window as its Sub Main does; Form1_Load runs inside Show.</summary>
-    Protected Function MainWindow() As Rireki_keeper.Form1
-        Dim main As New Rireki_keeper.Form1
+    Protected Function MainWindow() As Form1
+        Dim main As New Form1
         main.Show()
         Application.DoEvents()
         Return main
@@ -53,16 +73,51 @@ Public MustInherit Class FormTest
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Selects and focuses row index of the list, as a click on it does.</summary>
-    Protected Shared Sub SelectRow(main As Rireki_keeper.Form1, index As Integer)
+    ''' <summary>Selects and focuses a row of the list, as a click on it does.</summary>
+    Protected Shared Sub SelectRow(main As Form1, index As Integer)
         main.ListView1.Items(index).Selected = True
         main.ListView1.Items(index).Focused = True
     End Sub
+
+    ''' <summary>Writes a record into a slot of the data file, before the window reads it.</summary>
+    Protected Shared Sub Seed(slot As Integer, title As String, Optional fee As String = "", Optional remark As String = "",
+                              Optional picture As String = "", Optional date2 As String = "", Optional date3 As String = "")
+        Dim record = Read(slot)
+        record.Namec = title : record.Namel = fee : record.Namee = remark : record.Namei = picture
+        record.Namep = date2 : record.Nameq = date3 : record.Nameb = "2026/12/01"
+        FileOpen(1, DataFile, OpenMode.Random, , , Len(record))
+        FilePut(1, record, slot)
+        FileClose(1)
+    End Sub
+
+    ''' <summary>Reads a record of the data file as the program's own structure.</summary>
+    Protected Shared Function Read(slot As Integer, Optional name As String = DataFile) As Form1.Person
+        Dim record As New Form1.Person
+        FileOpen(1, name, OpenMode.Random, , , Len(record))
+        FileGet(1, record, slot)
+        FileClose(1)
+        Return record
+    End Function
+
+    ''' <summary>The cells of a list row, trimmed.</summary>
+    Protected Shared Function Cells(main As Form1, index As Integer) As String()
+        Return main.ListView1.Items(index).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text.Trim(" "c, ChrW(0))).ToArray()
+    End Function
+
+    ''' <summary>The colour on screen at a point of a control.</summary>
+    Protected Shared Function ScreenColor(target As Control, x As Integer, y As Integer) As Color
+        Application.DoEvents()
+        Using shot As New Bitmap(1, 1), g = Graphics.FromImage(shot)
+            g.CopyFromScreen(target.PointToScreen(New Point(x, y)), Point.Empty, New Size(1, 1))
+            Return shot.GetPixel(0, 0)
+        End Using
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Watcher.Dispose()
         For Each open In Application.OpenForms.Cast(Of Form)().ToList()
             open.Dispose()
         Next
+        FileClose()
     End Sub
 End Class

@@ -455,7 +455,7 @@ err_syori:
         dfile_p(j) = TextBox7.Text
         dfile_q(j) = TextBox11.Text
         ' 文字数調整
-        sja = dfile_b(j)
+        sja = dfile_c(j)
         jaa = Len(sja)
         jg = 0
         jh = 0
@@ -473,7 +473,7 @@ err_syori:
             MsgBox("タイトルの入力数が多すぎます、全角の入力数は" & "45" & "文字までです", MsgBoxStyle.OkOnly, "注意")
             Exit Sub
         End If
-        dfile_b(j) = dfile_b(j) & Space(jaa)
+        dfile_c(j) = dfile_c(j) & Space(jaa)
         ' マウスポインタをビジー状態にする
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim filena_a As Integer
@@ -603,7 +603,7 @@ err_syori:
         dfile_p(j) = TextBox7.Text
         dfile_q(j) = TextBox11.Text
         ' 文字数調整
-        sja = dfile_b(j)
+        sja = dfile_c(j)
         jaa = Len(sja)
         jg = 0
         jh = 0
@@ -621,7 +621,7 @@ err_syori:
             MsgBox("タイトルの入力数が多すぎます、全角の入力数は" & "45" & "文字までです", MsgBoxStyle.OkOnly, "注意")
             Exit Sub
         End If
-        dfile_b(j) = dfile_b(j) & Space(jaa)
+        dfile_c(j) = dfile_c(j) & Space(jaa)
         ' マウスポインタをビジー状態にする
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim filena_a As Integer

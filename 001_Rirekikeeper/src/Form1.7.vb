@@ -286,7 +286,7 @@ errline:
             ' 5) gives "a.jpg".
             For j = 1 To ja
                 If Mid(sj, j, 1) = "" Then Exit For
-                If Mid(sj, j, 1) = "\" Then jb = j
+                If Mid(sj, j, 1) = "\" Or Mid(sj, j, 1) = "/" Then jb = j
             Next j
 
             If jb < 1 Then

@@ -175,6 +175,8 @@ Partial Public Class Form1
             dfile_m(DNo_b - j + 1) = dfile_m(DNo_b - j)
             dfile_n(DNo_b - j + 1) = dfile_n(DNo_b - j)
             dfile_o(DNo_b - j + 1) = dfile_o(DNo_b - j)
+            dfile_p(DNo_b - j + 1) = dfile_p(DNo_b - j)
+            dfile_q(DNo_b - j + 1) = dfile_q(DNo_b - j)
 
         Next
 
@@ -195,6 +197,8 @@ Partial Public Class Form1
         dfile_m(DNo_b - j) = " "
         dfile_n(DNo_b - j) = " "
         dfile_o(DNo_b - j) = " "
+        dfile_p(DNo_b - j) = " "
+        dfile_q(DNo_b - j) = " "
 
         Dim Rec2 As Person
         Dim Rec_len As Long
@@ -228,6 +232,8 @@ Partial Public Class Form1
             Rec2.Namem = dfile_m(j)
             Rec2.Namen = dfile_n(j)
             Rec2.Nameo = dfile_o(j)
+            Rec2.Namep = dfile_p(j)
+            Rec2.Nameq = dfile_q(j)
             FilePut(FileNum, Rec2, j)                '書き込み
         Next
 
@@ -242,7 +248,7 @@ Partial Public Class Form1
 
             ListView1.Items(DNo2).Text = dfile_a(DNo2 + 1)
             ' The column order here must match the ListView's columns, which show only fields b,
-            ' c, d, e, f, g, j and k.
+            ' c, d, e, f, g, j, l, p and q.
             ListView1.Items(DNo2).SubItems.Add(dfile_b(DNo2 + 1))
             ListView1.Items(DNo2).SubItems.Add(dfile_c(DNo2 + 1))
             ListView1.Items(DNo2).SubItems.Add(dfile_d(DNo2 + 1))
@@ -250,7 +256,9 @@ Partial Public Class Form1
             ListView1.Items(DNo2).SubItems.Add(dfile_f(DNo2 + 1))
             ListView1.Items(DNo2).SubItems.Add(dfile_g(DNo2 + 1))
             ListView1.Items(DNo2).SubItems.Add(dfile_j(DNo2 + 1))
-            ListView1.Items(DNo2).SubItems.Add(dfile_k(DNo2 + 1))
+            ListView1.Items(DNo2).SubItems.Add(dfile_l(DNo2 + 1))
+            ListView1.Items(DNo2).SubItems.Add(dfile_p(DNo2 + 1))
+            ListView1.Items(DNo2).SubItems.Add(dfile_q(DNo2 + 1))
 
         Next
 
