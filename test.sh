@@ -10,7 +10,9 @@ xvfb-run -a -s "-screen 0 1280x1024x24" mono \
     "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     tests/bin/Debug/net48/Tests.dll -parallel none -xml tests/bin/results.xml "$@"
 python3 - <<'PY'
-import xml.etree.ElementTree as ET
+import os, sys, xml.etree.ElementTree as ET
+if not os.path.exists('tests/bin/results.xml'):
+    sys.exit('The test runner ended without its report: a test reached End or the runner crashed.')
 a = ET.parse('tests/bin/results.xml').getroot().find('assembly')
 print(f"{a.get('passed')} passed, {int(a.get('failed')) + int(a.get('errors'))} failed")
 PY

@@ -67,8 +67,8 @@ Public MustInherit Class FormTest
         Return main
     End Function
 
-    ''' <summary>Raises an event of a control through its protected On... method, as a user's act does.</summary>
-    Protected Shared Sub Raise(target As Control, method As String, args As EventArgs)
+    ''' <summary>Raises an event of a control or component through its protected On... method, as a user's act does.</summary>
+    Protected Shared Sub Raise(target As Object, method As String, args As EventArgs)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
         Application.DoEvents()
     End Sub
@@ -119,5 +119,7 @@ Public MustInherit Class FormTest
             open.Dispose()
         Next
         FileClose()
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Directory.Delete(Folder, True)
     End Sub
 End Class
