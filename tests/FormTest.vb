@@ -35,6 +35,7 @@ Public MustInherit Class FormTest
     End Sub
 
     Private Sub AnswerBoxes(sender As Object, e As EventArgs)
+        Answered.RemoveWhere(Function(shown) Not shown.Visible)
         For Each box In Application.OpenForms.Cast(Of Form)().ToList()
             If Not box.Visible Then Continue For
             If box.GetType().Name = "MessageBoxForm" AndAlso Answered.Add(box) Then
