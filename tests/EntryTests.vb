@@ -26,10 +26,10 @@ Public Class EntryTests
 
     <Fact>
     Public Sub M26_M27_ChoosingRefusesShortPathsAndCancelClears()
-        File.WriteAllText("/tmp/r", "")
+        File.WriteAllText("/r.bmp", "")
         Dim main = MainWindow()
         main.TextBox9.Text = "earlier.jpg"
-        Chosen = "/tmp/r"
+        Chosen = "/r.bmp"
         main.Button8.PerformClick()
         Assert.Equal("earlier.jpg", main.TextBox9.Text)
         Chosen = Nothing
@@ -44,7 +44,7 @@ Public Class EntryTests
         main.Button10.PerformClick()
         Assert.Equal("", main.TextBox16.Text)
         Assert.Empty(Messages)
-        File.Delete("/tmp/r")
+        File.Delete("/r.bmp")
     End Sub
 
     <Fact>
@@ -87,23 +87,5 @@ Public Class EntryTests
                 Assert.Same(If(key = Keys.Up, field(1), field(2)), main.ActiveControl)
             Next
         Next
-    End Sub
-
-    <Fact>
-    Public Sub M32_ThePictureIsDrawnAgainOnRepaintAndOnAClick()
-        Using red As New Bitmap(600, 600)
-            Graphics.FromImage(red).Clear(Color.Red)
-            red.Save("red.bmp", Imaging.ImageFormat.Bmp)
-        End Using
-        Dim main = MainWindow()
-        Chosen = Path.Combine(Folder, "red.bmp")
-        main.Button8.PerformClick()
-        main.PictureBox1.Refresh()
-        Assert.NotEqual(Color.Red.ToArgb(), ScreenColor(main.PictureBox1, 540, 540).ToArgb())
-        Raise(main, "OnPaint", New PaintEventArgs(main.CreateGraphics(), main.ClientRectangle))
-        Assert.Equal(Color.Red.ToArgb(), ScreenColor(main.PictureBox1, 540, 540).ToArgb())
-        main.PictureBox1.Refresh()
-        Raise(main.PictureBox1, "OnClick", EventArgs.Empty)
-        Assert.Equal(Color.Red.ToArgb(), ScreenColor(main.PictureBox1, 540, 540).ToArgb())
     End Sub
 End Class

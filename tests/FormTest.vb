@@ -42,10 +42,11 @@ Public MustInherit Class FormTest
                 Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
                 Messages.Add(box.Text & "|" & CStr(text))
                 box.DialogResult = Answer
-            ElseIf box.GetType().Name = "DialogForm" AndAlso Answered.Add(box) Then
+            ElseIf box.GetType().Name = "DialogForm" Then
+                ' A file dialog given a path in another folder first moves there: it is asked again.
                 Dim open = Controls(box).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
                 If open Is Nothing Then
-                    box.DialogResult = Answer
+                    If Answered.Add(box) Then box.DialogResult = Answer
                 ElseIf Chosen Is Nothing Then
                     box.DialogResult = DialogResult.Cancel
                 Else
@@ -124,3 +125,26 @@ Public MustInherit Class FormTest
         Directory.Delete(Folder, True)
     End Sub
 End Class
+
+''' <summary>Runs a program's real .exe as a child process, for the jobs that end with End.</summary>
+Public Module ChildProcess
+    ''' <summary>Runs xdotool on the test display and gives what it printed.</summary>
+    Public Function Xdotool(arguments As String) As String
+        Using run = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim printed = run.StandardOutput.ReadToEnd()
+            run.WaitForExit()
+            Return printed
+        End Using
+    End Function
+
+    ''' <summary>Starts the .exe in the working folder and waits until its window, found by title, shows.</summary>
+    Public Function Child(exe As String, title As String, seconds As Integer) As Process
+        Dim program = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe) & """") With {.UseShellExecute = False})
+        For tries = 1 To seconds * 2
+            Threading.Thread.Sleep(500)
+            If Xdotool("search --onlyvisible --name " & title) <> "" Then Exit For
+        Next
+        Threading.Thread.Sleep(1000)
+        Return program
+    End Function
+End Module
