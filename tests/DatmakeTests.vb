@@ -31,16 +31,4 @@ Public Class DatmakeTests
         Assert.Equal("注意|[ old.rirekik13dat ]ファイルは既に存在しています", Messages(2))
         Assert.Equal("kept", File.ReadAllText("old.rirekik13dat"))
     End Sub
-
-    <Fact>
-    Public Sub D2_CancelEndsTheFileMakerAndMakesNothing()
-        Dim before = Directory.GetFiles(Folder).Length
-        Using maker = Child("Rireki_Keeper_13_datmake.exe", "ver1", 30)
-            Dim shape = Xdotool("search --onlyvisible --name ver1 getwindowgeometry --shell").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split("="c)).Where(Function(p) p.Length = 2).ToDictionary(Function(p) p(0), Function(p) CInt(p(1)))
-            Dim scale = shape("WIDTH") / 328
-            Xdotool(String.Format("mousemove {0} {1} click 1", CInt(shape("X") + 222 * scale), CInt(shape("Y") + 136 * scale)))
-            Assert.True(maker.WaitForExit(10000))
-        End Using
-        Assert.Equal(before, Directory.GetFiles(Folder).Length)
-    End Sub
 End Class

@@ -137,14 +137,10 @@ Public Module ChildProcess
         End Using
     End Function
 
-    ''' <summary>Starts the .exe in the working folder and waits until its window, found by title, shows.</summary>
-    Public Function Child(exe As String, title As String, seconds As Integer) As Process
+    ''' <summary>Starts the .exe in the working folder and gives its window the seconds it takes to load.</summary>
+    Public Function Child(exe As String, seconds As Integer) As Process
         Dim program = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe) & """") With {.UseShellExecute = False})
-        For tries = 1 To seconds * 2
-            Threading.Thread.Sleep(500)
-            If Xdotool("search --onlyvisible --name " & title) <> "" Then Exit For
-        Next
-        Threading.Thread.Sleep(1000)
+        Threading.Thread.Sleep(seconds * 1000)
         Return program
     End Function
 End Module

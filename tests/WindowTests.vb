@@ -84,7 +84,7 @@ Public Class WindowTests
         Dim saved = Layout()
         saved.setNamec9 = "0" : saved.setNamec14 = "0"
         WriteLayout(saved)
-        Using program = Child("Rirekikeeper.exe", "rirekik13dat", 120)
+        Using program = Child("Rirekikeeper.exe", 100)
             Xdotool("mousemove 20 8 click 1")
             Threading.Thread.Sleep(1000)
             Xdotool("mousemove 40 136 click 1")
