@@ -8,7 +8,7 @@ rm -f tests/bin/results.xml
 export LANG=ja_JP.UTF-8 PATH="$PWD/stubs:$PATH"
 timeout 3600 xvfb-run -a -s "-screen 0 1280x1024x24" mono \
     "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-    tests/bin/Debug/net48/Tests.dll -parallel none -xml tests/bin/results.xml "$@"
+    tests/bin/Debug/net48/Tests.dll -parallel none -verbose -xml tests/bin/results.xml "$@"
 python3 - <<'PY'
 import os, sys, xml.etree.ElementTree as ET
 if not os.path.exists('tests/bin/results.xml'):
