@@ -50,8 +50,11 @@ Public MustInherit Class FormTest
                 ElseIf Chosen Is Nothing Then
                     box.DialogResult = DialogResult.Cancel
                 Else
-                    Controls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Chosen
-                    open.PerformClick()
+                    Dim name = Controls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    If name.Text <> Chosen Then
+                        name.Text = Chosen
+                        open.PerformClick()
+                    End If
                 End If
             End If
         Next
