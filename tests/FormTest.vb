@@ -96,9 +96,9 @@ Public MustInherit Class FormTest
     End Sub
 
     ''' <summary>Reads a record of the data file as the program's own structure.</summary>
-    Protected Shared Function Read(slot As Integer, Optional name As String = DataFile) As Form1.Person
+    Protected Shared Function Read(slot As Integer) As Form1.Person
         Dim record As New Form1.Person
-        FileOpen(1, name, OpenMode.Random, , , Len(record))
+        FileOpen(1, DataFile, OpenMode.Random, , , Len(record))
         FileGet(1, record, slot)
         FileClose(1)
         Return record
