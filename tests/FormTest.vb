@@ -20,7 +20,8 @@ Public MustInherit Class FormTest
     Protected Answer As DialogResult = DialogResult.OK
     ''' <summary>The path that a file dialog is given; Nothing answers it with Cancel.</summary>
     Protected Chosen As String
-    Private ReadOnly Answered As New HashSet(Of Form)
+    ''' <summary>Ticks that each shown box has stood since it was shown or last answered.</summary>
+    Private ReadOnly Standing As New Dictionary(Of Form, Integer)
     Private ReadOnly Watcher As New Timer With {.Interval = 50}
 
     Protected Sub New()
@@ -35,27 +36,32 @@ Public MustInherit Class FormTest
     End Sub
 
     Private Sub AnswerBoxes(sender As Object, e As EventArgs)
-        Answered.RemoveWhere(Function(shown) Not shown.Visible)
+        For Each gone In Standing.Keys.Where(Function(shown) Not shown.Visible).ToList()
+            Standing.Remove(gone)
+        Next
         For Each box In Application.OpenForms.Cast(Of Form)().ToList()
             If Not box.Visible Then Continue For
-            If box.GetType().Name = "MessageBoxForm" AndAlso Answered.Add(box) Then
+            Dim ticks As Integer
+            Dim first = Not Standing.TryGetValue(box, ticks)
+            Standing(box) = ticks + 1
+            If box.GetType().Name = "MessageBoxForm" AndAlso (first OrElse ticks >= 20) Then
                 Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-                Messages.Add(box.Text & "|" & CStr(text))
+                If first Then Messages.Add(box.Text & "|" & CStr(text))
                 box.DialogResult = Answer
-            ElseIf box.GetType().Name = "DialogForm" Then
-                ' A file dialog given a path in another folder first moves there: it is asked again.
+                Standing(box) = 1
+            ElseIf box.GetType().Name = "DialogForm" AndAlso ticks >= 20 Then
+                ' Answered after a second, as a user would: Mono's file dialog makes picture
+                ' thumbnails on a thread that deadlocks with a close while it runs.
                 Dim open = Controls(box).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
                 If open Is Nothing Then
-                    If Answered.Add(box) Then box.DialogResult = Answer
+                    box.DialogResult = Answer
                 ElseIf Chosen Is Nothing Then
                     box.DialogResult = DialogResult.Cancel
                 Else
-                    Dim name = Controls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                    If name.Text <> Chosen Then
-                        name.Text = Chosen
-                        open.PerformClick()
-                    End If
+                    Controls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Chosen
+                    open.PerformClick()
                 End If
+                Standing(box) = 1
             End If
         Next
     End Sub
