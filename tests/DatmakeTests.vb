@@ -31,4 +31,18 @@ Public Class DatmakeTests
         Assert.Equal("注意|[ old.rirekik13dat ]ファイルは既に存在しています", Messages(2))
         Assert.Equal("kept", File.ReadAllText("old.rirekik13dat"))
     End Sub
+
+    <Fact>
+    Public Sub D2_CancelEndsTheMakerAndMakesNothing()
+        Dim before = Directory.GetFiles(Folder)
+        Using maker = Child("Rireki_Keeper_13_datmake.exe", 15)
+            ' The form is the first window with "ver1" in its name; its buttons scale with its size.
+            Dim window = Xdotool("search --name ver1 getwindowgeometry --shell %1").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).
+                Select(Function(line) line.Split("="c)).ToDictionary(Function(pair) pair(0), Function(pair) CInt(pair(1)))
+            Xdotool($"mousemove {window("X") + 222 * window("WIDTH") \ 328} {window("Y") + 136 * window("HEIGHT") \ 166} click 1")
+            Assert.True(maker.WaitForExit(30000))
+            Assert.Equal(0, maker.ExitCode)
+        End Using
+        Assert.Equal(before, Directory.GetFiles(Folder))
+    End Sub
 End Class

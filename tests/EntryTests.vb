@@ -48,6 +48,25 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub M32_ThePictureIsDrawnAgainOnRepaintAndOnAClick()
+        SaveRedPicture()
+        Dim main = MainWindow()
+        Chosen = Path.Combine(Folder, "red.bmp")
+        main.Button8.PerformClick()
+        main.PictureBox1.Refresh()
+        Assert.NotEqual(Color.Red.ToArgb(), ScreenColor(main.PictureBox1, 540, 540).ToArgb())
+
+        Raise(main.PictureBox1, "OnClick", EventArgs.Empty)
+        Assert.Equal(Color.Red.ToArgb(), ScreenColor(main.PictureBox1, 540, 540).ToArgb())
+        main.PictureBox1.Refresh()
+        Using g = main.CreateGraphics()
+            Raise(main, "OnPaint", New PaintEventArgs(g, main.ClientRectangle))
+        End Using
+        Assert.Equal(Color.Red.ToArgb(), ScreenColor(main.PictureBox1, 540, 540).ToArgb())
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub M28_PlayRefusesShortTextAndAMissingFile()
         Dim main = MainWindow()
         main.TextBox16.Text = "a.mp4"

@@ -115,6 +115,14 @@ Public MustInherit Class FormTest
         Return main.ListView1.Items(index).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text.Trim(" "c, ChrW(0))).ToArray()
     End Function
 
+    ''' <summary>Saves a red 600x600 picture as red.bmp in the working folder.</summary>
+    Protected Shared Sub SaveRedPicture()
+        Using red As New Bitmap(600, 600)
+            Graphics.FromImage(red).Clear(Color.Red)
+            red.Save("red.bmp", Imaging.ImageFormat.Bmp)
+        End Using
+    End Sub
+
     ''' <summary>The colour on screen at a point of a control.</summary>
     Protected Shared Function ScreenColor(target As Control, x As Integer, y As Integer) As Color
         Application.DoEvents()

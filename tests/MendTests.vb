@@ -38,10 +38,7 @@ Public Class MendTests
 
     <Fact>
     Public Sub M26_ChoosingAPictureByASlashPathFillsTheNameAndDrawsIt()
-        Using red As New Bitmap(600, 600)
-            Graphics.FromImage(red).Clear(Color.Red)
-            red.Save("red.bmp", Imaging.ImageFormat.Bmp)
-        End Using
+        SaveRedPicture()
         Dim main = MainWindow()
         Chosen = Path.Combine(Folder, "red.bmp")
         main.Button8.PerformClick()
