@@ -9,6 +9,7 @@ Public Class MendTests
         Seed(1, "AAAA", fee:="300", date2:="PPPP", date3:="QQQQ")
         Dim main = MainWindow()
         SelectRow(main, 0)
+        main.ListView1.Items(5).Focused = True
         main.下へ一行ずらすToolStripMenuItem.PerformClick()
 
         Assert.Empty(Messages)

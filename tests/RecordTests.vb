@@ -97,6 +97,7 @@ Public Class RecordTests
         Assert.Equal(before, File.ReadAllBytes(DataFile))
 
         main.TextBox3.Text = New String("a"c, 90)
+        main.ListView1.Items(0).Focused = True
         main.Button3.PerformClick()
         Assert.Equal(3, Messages.Count)
         Assert.Equal(New String("a"c, 90), Read(5).Namec)
@@ -121,6 +122,7 @@ Public Class RecordTests
         main.Button6.PerformClick()
         Assert.Equal({"注意|リストが選択されていません"}, Messages)
         SelectRow(main, 1)
+        main.ListView1.Items(0).Focused = True
         main.Button6.PerformClick()
         Dim erased = Read(2)
         Assert.Equal((2, "2    "), (erased.ID, erased.Namea))

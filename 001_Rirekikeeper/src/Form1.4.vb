@@ -555,7 +555,7 @@ err_syori:
         ' itino_aa is the list row and fileno_aa is the record number from that row's text.
         ' Button2 later reuses both.
         itino_aa = ListView1.SelectedIndices(0)
-        TextBox1.Text = ListView1.FocusedItem.Text
+        TextBox1.Text = ListView1.Items(itino_aa).Text
         fileno_aa = CInt(Val(TextBox1.Text))
         err_hatusei_aa = 0
         ' Str puts a leading space before a positive number, so TextBox1 gets " 12" rather than

@@ -71,7 +71,7 @@ ERR_Button5_Click:
 		' SelectedIndices.Item(0) throws when no row is selected. The flag lets the handler show a
 		' notice and return instead of ending the program.
 		itino_aa = ListView1.SelectedIndices.Item(0) 'リストViewから何行目の選択かを求める
-		TextBox1.Text = ListView1.FocusedItem.Text '行目の行キーが得られる
+		TextBox1.Text = ListView1.Items.Item(itino_aa).Text '行目の行キーが得られる
 		' While search results are shown, the row index and the record number differ. The file
 		' position comes from the row key, not from itino_aa.
 		fileno_aa = Val(TextBox1.Text)

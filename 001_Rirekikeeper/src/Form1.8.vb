@@ -126,7 +126,7 @@ Partial Public Class Form1
         Dim DNo As Integer
         Dim idx As Integer
         idx = ListView1.SelectedIndices(0)
-        TextBox6.Text = ListView1.FocusedItem.Text
+        TextBox6.Text = ListView1.Items(idx).Text
         DNo = CInt(Val(TextBox6.Text))
 
         err_hatusei_aa = 0
