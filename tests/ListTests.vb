@@ -24,7 +24,7 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub M9_SearchNeedsEveryTermCaseAsideAndTotalsTheHits()
+    Public Sub M9_SearchNeedsEachOfTheFirst20TermsCaseAsideAndTotalsTheHits()
         Seed(1, "Star Wars", fee:="300", remark:="レンタル 新作")
         Seed(2, "スター・ウォーズ", fee:="1200", remark:="購入")
         Seed(3, "star trek", fee:="500", remark:="レンタル")
@@ -41,6 +41,10 @@ Public Class ListTests
         Assert.Equal({"Star Wars", "star trek"}, Titles(main))
         Assert.Equal("800", main.TextBox17.Text)
         Assert.False(main.Button1.Enabled)
+
+        main.TextBox10.Text = String.Join(" ", Enumerable.Repeat("wars", 20)) & " zzz zzz"
+        main.Button7.PerformClick()
+        Assert.Equal({"Star Wars"}, Titles(main))
 
         main.TextBox10.Text = "star　新作"
         Raise(main.TextBox10, "OnKeyDown", New KeyEventArgs(Keys.Enter))

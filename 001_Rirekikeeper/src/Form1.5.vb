@@ -201,6 +201,8 @@ ERR_Button7_Click:
 		Dim fStr As String
 		sp = ""
 		For i = 1 To sLength
+			' Terms after the 20th are dropped here, so sn never passes the bound of sm.
+			If sn >= 20 Then Exit For
 			fStr = Mid(kensaku_saa, i, 1)
 			' Leading spaces and runs of half-width or full-width spaces produce no term, because
 			' sp is still empty.
