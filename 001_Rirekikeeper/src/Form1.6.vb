@@ -299,10 +299,10 @@ ErrorHandler:
             If iji = "\" Then range = jm + 1
         Next jm
         If range > 0 Then sj = Mid(sj, range)
-        dat_filename = sj
-        Me.Text = dat_filename + " - 鑑賞履歴_Keeper"
-        ' Restoring path_aa means the bare file name is looked up in the starting directory, not
-        ' in the folder picked in the dialog.
+        dat_filename = Trim(OpenFileDialog2.FileName)
+        Me.Text = sj + " - 鑑賞履歴_Keeper"
+        ' The title shows the bare name, while dat_filename keeps the full path, so the file is
+        ' read and saved in the folder picked in the dialog after path_aa is restored.
         System.IO.Directory.SetCurrentDirectory(path_aa)
 
 
