@@ -147,7 +147,12 @@ End Class
 Public Module ChildProcess
     ''' <summary>Runs xdotool on the test display and gives what it printed.</summary>
     Public Function Xdotool(arguments As String) As String
-        Using run = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return Output("xdotool", arguments)
+    End Function
+
+    ''' <summary>Runs a program, waits for it and gives what it printed on standard output.</summary>
+    Public Function Output(program As String, arguments As String) As String
+        Using run = Process.Start(New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim printed = run.StandardOutput.ReadToEnd()
             run.WaitForExit()
             Return printed

@@ -55,7 +55,7 @@ Public Class OutsideTests
     End Sub
 
     <Fact>
-    Public Sub M19_PrintPrintsTheListWithItsTitles()
+    Public Sub M19_PrintPrintsEveryPageOfTheListAndTheSearchHitsWithTheirTitles()
         Seed(1, "First Title")
         Seed(2, "二番目の作品")
         Dim main = MainWindow()
@@ -68,20 +68,25 @@ Public Class OutsideTests
             End Using
             Return
         End If
+        Assert.Matches("Pages:\s+49\n", Output("pdfinfo", """" & Printed(main) & """"))
+
+        main.TextBox10.Text = "二番目"
+        main.Button7.PerformClick()
+        Dim text = Output("pdftotext", """" & Printed(main) & """ -").Replace(" ", "")
+        Assert.Contains("二番目の作品", text)
+        Assert.DoesNotContain("FirstTitle", text)
+        Assert.Empty(Messages)
+    End Sub
+
+    ''' <summary>Prints the list to the PDF queue and gives the new PDF once the queue has emptied.</summary>
+    Private Shared Function Printed(main As Rireki_keeper.Form1) As String
         Dim pdfFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
         Dim before = If(Directory.Exists(pdfFolder), Directory.GetFiles(pdfFolder), {})
         main.MenuItem20.PerformClick()
-        Assert.Empty(Messages)
-
-        Dim pdf As String = Nothing
-        For tries = 1 To 300
-            Threading.Thread.Sleep(100)
-            pdf = If(Directory.Exists(pdfFolder), Directory.GetFiles(pdfFolder).Except(before).FirstOrDefault(), Nothing)
-            If pdf IsNot Nothing AndAlso New FileInfo(pdf).Length > 0 Then Exit For
+        For tries = 1 To 120
+            Threading.Thread.Sleep(500)
+            If Output("lpstat", "-o") = "" Then Exit For
         Next
-        Threading.Thread.Sleep(1000)
-        Dim text = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Replace(" ", "")
-        Assert.Contains("FirstTitle", text)
-        Assert.Contains("二番目の作品", text)
-    End Sub
+        Return Directory.GetFiles(pdfFolder).Except(before).Single()
+    End Function
 End Class

@@ -264,6 +264,7 @@ ERR_Button7_Click:
 			' dfile_a holds the record number as text, so Val turns the hit back into the array
 			' index; "12" gives record 12.
 			dfile_kena(j) = sb(j) '//抽出時点で、ランダムファイルを移し、ファイル番号も得る
+			dm_lb1_b(j) = sb(j) ' PrintPage takes its rows from dm_lb1_b, so it prints the hits.
 			jo = Val(sb(j))
 			ListView1.Items.Add(dfile_a(jo))
 			ListView1.Items.Item(j - 1).SubItems.Add(dfile_b(jo))
@@ -312,6 +313,7 @@ reda_err:
 		ListView1.Items.Clear()
 		' All 3000 records are listed, blanks included, so row j-1 holds record j.
 		For j = 1 To 3000
+			dm_lb1_b(j) = dfile_a(j) ' Printing follows the full list again.
 			ListView1.Items.Add(dfile_a(j))
 			ListView1.Items.Item(j - 1).SubItems.Add(dfile_b(j))
 			ListView1.Items.Item(j - 1).SubItems.Add(dfile_c(j))

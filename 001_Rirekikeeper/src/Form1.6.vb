@@ -355,6 +355,7 @@ Start_Readfile:
         ' All 3000 slots are shown, including blank ones, and the fee column of every slot is
         ' added to the total.
         For j = 1 To 3000
+            dm_lb1_b(j) = dfile_a(j) ' Printing follows the full list of this file.
             ListView1.Items.Add(dfile_a(j))
             ListView1.Items(j - 1).SubItems.Add(dfile_b(j))
             ListView1.Items(j - 1).SubItems.Add(dfile_c(j))

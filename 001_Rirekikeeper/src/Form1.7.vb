@@ -421,6 +421,9 @@ errline:
 
         For j = 0 To 61
 
+            ' The last page stops at the list's end, as dm_lb1_b holds no record past it.
+            If j + (print_a * 62) > kensaku_max - 1 Then Exit For
+
             If j = 0 Then
 
                 ' The header sits at y = 31 with its rule at y = 47. Row j is drawn at y = 49 + 17
@@ -467,15 +470,19 @@ errline:
             End If
         Next j
 
-        ' After the loop j is 62, so this closing rule falls at y = 47 + 62 * 17 = 1101.
+        ' After a full page j is 62, so this closing rule falls at y = 47 + 62 * 17 = 1101.
         e.Graphics.DrawLine(pen2, 10, 47 + ((j * 17)) + (ja), 764, 47 + ((j * 17)) + (ja))
 
-        ' print_b becomes 1 once the rows printed so far reach kensaku_max. For 100 rows, page 1
-        ' gives 62 + 62 = 124 > 99.
+        ' print_b becomes 1 once the rows printed so far reach kensaku_max, and the next print
+        ' starts again at page 0. For 100 rows, page 1 gives 38 + 62 = 100 > 99. Otherwise the
+        ' next page is asked for.
         If j + (print_a * 62) > kensaku_max - 1 Then
             print_b = 1
+            print_a = 0
             Exit Sub
         End If
+        print_a = print_a + 1
+        e.HasMorePages = True
         pen2.Dispose()
 
         Exit Sub
