@@ -504,6 +504,11 @@ err_syori:
         ' 上書き保存
         FilePut(filena_a, file_a, rec_no)
         FileClose(filena_a)
+        ' The No. box may name another record than the chosen row, so the row that shows record j,
+        ' where the list shows it, is the one refreshed.
+        For jf = 0 To ListView1.Items.Count - 1
+            If Val(ListView1.Items(jf).Text) = j Then itino_aa = jf : fileno_aa = j
+        Next jf
         ' ListView のセット
         ' Record clear
         ListView1.Items().Item(itino_aa).SubItems.Clear()

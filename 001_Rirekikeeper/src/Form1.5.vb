@@ -392,23 +392,34 @@ ERR_ZenList:
 		' With no dot, the blank placeholder is shown. A dot at position 1 loads nothing and
 		' leaves the previous picture.
 		ja = InStr(1, sa_graph, ".", CompareMethod.Text) '画像項に"."があったら
+		' A picture that was only drawn (chosen with Button8) is released here; the one held by
+		' PictureBox1.Image is released when the next one replaces it.
+		If imagemake_aa = 1 And Not imageFile Is PictureBox1.Image Then imageFile.Dispose()
 		PictureBox1.Refresh()
 		If ja = 0 Then '右くらい白にしてみた
 			err_hatusei_image_aa = 1
 			' The placeholder is loaded by relative path, so it is looked up in the current
 			' working directory.
 			imageFile = System.Drawing.Image.FromFile("Callatec_white.jpg")
-			PictureBox1.CreateGraphics().DrawImage(imageFile, 0, 0)
+			With PictureBox1.CreateGraphics()
+				.DrawImage(imageFile, 0, 0)
+				.Dispose()
+			End With
+			If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
 			PictureBox1.Image = imageFile
 			err_hatusei_image_aa = 0
 		End If
 		If ja > 1 Then
 			imagedisp_aa = 1
-			' If loading fails, the handler sees this flag, clears the image flags and returns
-			' without a message.
+			' If loading fails, the handler sees imagedisp_aa = 1 and asks the user to check the
+			' file name.
 			err_hatusei_image_aa = 1
 			imageFile = System.Drawing.Image.FromFile(sa_graph)
-			PictureBox1.CreateGraphics().DrawImage(imageFile, 0, 0)
+			With PictureBox1.CreateGraphics()
+				.DrawImage(imageFile, 0, 0)
+				.Dispose()
+			End With
+			If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
 			PictureBox1.Image = imageFile
 			err_hatusei_image_aa = 0
 			imagemake_aa = 1
@@ -420,7 +431,7 @@ ERR_ListView1_DoubleClick:
 			err_hatusei_aa = 0
 			Exit Sub
 		End If
-		If err_hatusei_image_aa = 1 Then
+		If err_hatusei_image_aa = 1 And imagedisp_aa = 0 Then
 			imagedisp_aa = 0
 			imagemake_aa = 0
 			err_hatusei_image_aa = 0
@@ -429,6 +440,7 @@ ERR_ListView1_DoubleClick:
 		If imagedisp_aa = 1 Then '画像ファイル名があったにも関わらず、うまく表示できない場合エラーを返し、
 			MsgBox("エラーが発生しました、画像ファイル名に誤りがないか確認して下さい。  エラーナンバー=" & Str(Err.Number), MsgBoxStyle.OkOnly, "エラー")
 			imagedisp_aa = 0
+			err_hatusei_image_aa = 0
 			Exit Sub
 		End If
 		MsgBox("エラーが発生しました、アプリケーションを終了します" & Str(Err.Number), MsgBoxStyle.OkOnly, "エラー")

@@ -327,8 +327,13 @@ errline:
             ' imagedisp_aa = 1 and shows a message instead of ending the program.
             imagedisp_aa = 1
 
+            ' The picture chosen before is released, unless PictureBox1.Image still holds it.
+            If imagemake_aa = 1 And Not imageFile Is PictureBox1.Image Then imageFile.Dispose()
             imageFile = System.Drawing.Image.FromFile(sa_graph)
-            PictureBox1.CreateGraphics().DrawImage(imageFile, 0, 0)
+            With PictureBox1.CreateGraphics()
+                .DrawImage(imageFile, 0, 0)
+                .Dispose()
+            End With
 
             imagemake_aa = 1
 
@@ -362,7 +367,10 @@ errline:
         ' Drawing through CreateGraphics is not kept by the control; any repaint wipes it, so it
         ' is drawn again here after Refresh.
         If imagedisp_aa = 1 Then
-            PictureBox1.CreateGraphics().DrawImage(imageFile, 0, 0)
+            With PictureBox1.CreateGraphics()
+                .DrawImage(imageFile, 0, 0)
+                .Dispose()
+            End With
         End If
 
         Exit Sub
@@ -383,7 +391,10 @@ errline:
         PictureBox1.Refresh()
         If imagedisp_aa = 1 Then
             ' Clicking the picture redraws it with the same Refresh-then-draw order as Paint.
-            PictureBox1.CreateGraphics().DrawImage(imageFile, 0, 0)
+            With PictureBox1.CreateGraphics()
+                .DrawImage(imageFile, 0, 0)
+                .Dispose()
+            End With
         End If
 
         Exit Sub
@@ -472,6 +483,7 @@ errline:
 
         ' After a full page j is 62, so this closing rule falls at y = 47 + 62 * 17 = 1101.
         e.Graphics.DrawLine(pen2, 10, 47 + ((j * 17)) + (ja), 764, 47 + ((j * 17)) + (ja))
+        pen2.Dispose()
 
         ' print_b becomes 1 once the rows printed so far reach kensaku_max, and the next print
         ' starts again at page 0. For 100 rows, page 1 gives 38 + 62 = 100 > 99. Otherwise the
@@ -483,7 +495,6 @@ errline:
         End If
         print_a = print_a + 1
         e.HasMorePages = True
-        pen2.Dispose()
 
         Exit Sub
 errline:
