@@ -57,7 +57,7 @@ Public Class RecordTests
         SelectRow(main, 1)
         Raise(main.ListView1, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal("画像が壊れた題", main.TextBox3.Text)
-        Assert.Single(Messages)
+        Assert.Equal({"注意|リストが選択されていません", "エラー|エラーが発生しました、画像ファイル名に誤りがないか確認して下さい。  エラーナンバー= 53"}, Messages)
     End Sub
 
     <Fact>
