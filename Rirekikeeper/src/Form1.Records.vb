@@ -296,7 +296,7 @@ ERR_PROC:
         ' MsgBox returns MsgBoxResult, where 2 is Cancel, and the form-level j is reused to hold
         ' it.
         j = CInt(MsgBox("パスワード設定後は[鑑賞履歴_Keeper]を終了し再起動して下さい", MsgBoxStyle.OkCancel, "確認"))
-        If j = 2 Then
+        If j = MsgBoxResult.Cancel Then
             Exit Sub
         End If
 
@@ -320,16 +320,15 @@ ERR_PROC:
 
 
     ''' <summary>
-    ''' Key codes are 38 Up, 40 Down and 13 Enter, so focus moves ComboBox3, TextBox7, TextBox11 and
-    ''' ComboBox2 in order.
+    ''' Up, Down and Enter move focus through ComboBox3, TextBox7, TextBox11 and ComboBox2 in order.
     ''' </summary>
     Private Sub TextBox7_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox7.KeyDown
 
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             ComboBox3.Focus()
         End If
 
-        If e.KeyCode = 13 Or e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             TextBox11.Focus()
         End If
 
@@ -339,11 +338,11 @@ ERR_PROC:
     Private Sub TextBox11_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox11.KeyDown
 
 
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             TextBox7.Focus()
         End If
 
-        If e.KeyCode = 13 Or e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             ComboBox2.Focus()
         End If
 

@@ -387,8 +387,8 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         ' Shell starts the tool by relative name from the current directory in a normal focused
-        ' window (style 1) and returns without waiting for it.
-        MoveToExe = Shell("Rireki_Keeper_13_datmake.exe", 1)
+        ' window and returns without waiting for it.
+        MoveToExe = Shell("Rireki_Keeper_13_datmake.exe", AppWinStyle.NormalFocus)
         Exit Sub
 
 ErrorHandler:
