@@ -60,7 +60,7 @@ Partial Public Class Form1
     ''' Holds the string "0", not the number 0, so any test against it is a string comparison unless
     ''' VB converts it implicitly.
     ''' </summary>
-    Dim err_hatusei_image_aa As String = CStr(0)
+    Dim err_hatusei_image_aa As String = "0"
     Dim print_type As Integer = 0
     Dim imagedisp_aa As Integer = 0
     Dim imagemake_aa As Integer = 0

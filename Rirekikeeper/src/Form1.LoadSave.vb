@@ -230,8 +230,8 @@ Partial Public Class Form1
         If lvset_aa = 1 Then
             MenuItem21.Checked = False
             MenuItem22.Checked = True
-            ListView1.BackColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(0, Byte), CType(0, Byte))
-            ListView1.ForeColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(255, Byte), CType(0, Byte))
+            ListView1.BackColor = System.Drawing.Color.FromArgb(0, 0, 0)
+            ListView1.ForeColor = System.Drawing.Color.FromArgb(0, 255, 0)
         End If
         TextBox17.Text = Str(riyoukingoukei)
         ' マウスポインタを元の状態に戻す

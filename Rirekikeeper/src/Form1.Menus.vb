@@ -122,16 +122,16 @@ errline:
         MenuItem22.Checked = False
         ' lvset_aa 0 means black on white and 1 means green on black; the saved value must match
         ' the colours applied here.
-        ListView1.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte))
-        ListView1.ForeColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(0, Byte), CType(0, Byte))
+        ListView1.BackColor = System.Drawing.Color.FromArgb(255, 255, 255)
+        ListView1.ForeColor = System.Drawing.Color.FromArgb(0, 0, 0)
         lvset_aa = 0
     End Sub
 
     Private Sub MenuItem22_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
         MenuItem21.Checked = False
         MenuItem22.Checked = True
-        ListView1.BackColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(0, Byte), CType(0, Byte))
-        ListView1.ForeColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(255, Byte), CType(0, Byte))
+        ListView1.BackColor = System.Drawing.Color.FromArgb(0, 0, 0)
+        ListView1.ForeColor = System.Drawing.Color.FromArgb(0, 255, 0)
         lvset_aa = 1
     End Sub
 
@@ -415,7 +415,7 @@ errline:
 
         On Error GoTo errline
 
-        Dim pen2 As New System.Drawing.Pen(Color.FromArgb(CType(0, Integer), CType(0, Integer), CType(0, Integer)), 1)
+        Dim pen2 As New System.Drawing.Pen(Color.FromArgb(0, 0, 0), 1)
         '                                                         線の色              ,       幅
 
         If kensaku_max < 1 Then
