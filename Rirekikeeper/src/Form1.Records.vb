@@ -202,12 +202,10 @@ Partial Public Class Form1
 
         Dim Rec2 As Person
         Dim Rec_len As Long
-        Dim FileNum, DNoF As Integer
+        Dim FileNum As Integer
 
         Rec_len = Len(Rec2)
         FileNum = FreeFile()
-
-        DNoF = j
 
         ' The record length comes from Len of the Person structure, so FilePut with record number
         ' j lands on that slot's position in the file.
@@ -300,10 +298,9 @@ ERR_PROC:
             Exit Sub
         End If
 
-        Dim retInt As Integer
         ' Shell does not wait for the tool to close, and the tool is found by the bare file name,
         ' so a missing file raises an error that ends the program.
-        retInt = Shell("Rpassword.exe", AppWinStyle.NormalFocus, False)
+        Shell("Rpassword.exe", AppWinStyle.NormalFocus, False)
 
         Exit Sub
 
@@ -352,11 +349,9 @@ ERR_PROC:
 
         On Error GoTo ERR_PROC
 
-        Dim month_txt As String
         ' CStr formats the date with the current culture, so the text differs between system
         ' settings.
-        month_txt = CStr(MonthCalendar1.SelectionStart)
-        TextBox7.Text = month_txt
+        TextBox7.Text = CStr(MonthCalendar1.SelectionStart)
 
         Exit Sub
 
@@ -373,9 +368,7 @@ ERR_PROC:
 
         On Error GoTo ERR_PROC
 
-        Dim month_txt As String
-        month_txt = CStr(MonthCalendar1.SelectionStart)
-        TextBox11.Text = month_txt
+        TextBox11.Text = CStr(MonthCalendar1.SelectionStart)
 
         Exit Sub
 
@@ -408,9 +401,7 @@ ERR_PROC:
 
         On Error GoTo ERR_PROC
 
-        Dim month_txt As String
-        month_txt = CStr(MonthCalendar1.SelectionStart)
-        TextBox2.Text = month_txt
+        TextBox2.Text = CStr(MonthCalendar1.SelectionStart)
 
         Exit Sub
 

@@ -26,7 +26,7 @@ Partial Public Class Form1
                 ' empty nor 90 spaces. The check is dfile_c for column 0 and dfile_b or dfile_c
                 ' for the other columns.
                 If kensaku_ing = 0 Then
-                    If dfile_c(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L10
+                    If dfile_c(j) = "" Or dfile_c(j) = Space(90) Then GoTo L10
                     lb1_suu = lb1_suu + 1
                     ' Each item is "key=,=record number". The record number after the separator
                     ' lets a row be found again once the ListBox has reordered the items.
@@ -44,7 +44,7 @@ L10:            End If
         If jn = 1 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L11
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L11
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_b(j) + "=,=" + dfile_a(j))
 L11:            End If
@@ -58,7 +58,7 @@ L11:            End If
         If jn = 2 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L12
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L12
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_c(j) + "=,=" + dfile_a(j))
 L12:            End If
@@ -72,7 +72,7 @@ L12:            End If
         If jn = 3 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L13
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L13
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_d(j) + "=,=" + dfile_a(j))
 L13:            End If
@@ -86,7 +86,7 @@ L13:            End If
         If jn = 4 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L14
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L14
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_e(j) + "=,=" + dfile_a(j))
 L14:            End If
@@ -100,7 +100,7 @@ L14:            End If
         If jn = 5 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L15
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L15
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_f(j) + "=,=" + dfile_a(j))
 L15:            End If
@@ -114,7 +114,7 @@ L15:            End If
         If jn = 6 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L16
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L16
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_g(j) + "=,=" + dfile_a(j))
 L16:            End If
@@ -128,7 +128,7 @@ L16:            End If
         If jn = 7 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L17
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L17
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_j(j) + "=,=" + dfile_a(j))
 L17:            End If
@@ -142,10 +142,10 @@ L17:            End If
         If jn = 8 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L1718
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L18
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_l(j) + "=,=" + dfile_a(j))
-L1718:            End If
+L18:            End If
                 If kensaku_ing = 1 Then
                     ja = Val(dfile_kena(j))
                     lb1_suu = lb1_suu + 1
@@ -156,10 +156,10 @@ L1718:            End If
         If jn = 9 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L172728
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L19
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_p(j) + "=,=" + dfile_a(j))
-L172728:            End If
+L19:            End If
                 If kensaku_ing = 1 Then
                     ja = Val(dfile_kena(j))
                     lb1_suu = lb1_suu + 1
@@ -170,10 +170,10 @@ L172728:            End If
         If jn = 10 Then
             For j = 1 To kensaku_max
                 If kensaku_ing = 0 Then
-                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then jb = jb : GoTo L1729
+                    If dfile_b(j) = "" Or dfile_c(j) = Space(90) Then GoTo L20
                     lb1_suu = lb1_suu + 1
                     ListBox1.Items.Add(dfile_q(j) + "=,=" + dfile_a(j))
-L1729:            End If
+L20:            End If
                 If kensaku_ing = 1 Then
                     ja = Val(dfile_kena(j))
                     lb1_suu = lb1_suu + 1
@@ -383,12 +383,11 @@ ErrorHandler:
         End
     End Sub
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        Dim MoveToExe As Integer
         On Error GoTo ErrorHandler
 
         ' Shell starts the tool by relative name from the current directory in a normal focused
         ' window and returns without waiting for it.
-        MoveToExe = Shell("Rireki_Keeper_13_datmake.exe", AppWinStyle.NormalFocus)
+        Shell("Rireki_Keeper_13_datmake.exe", AppWinStyle.NormalFocus)
         Exit Sub
 
 ErrorHandler:
