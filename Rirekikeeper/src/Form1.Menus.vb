@@ -551,52 +551,52 @@ errline:
         colu_8 = ListView1.Columns.Item(8).Width
 
 
-        Dim xx As Person3
-        Dim x As Long
-        Dim xm As Integer
+        Dim dat As Person3
+        Dim dataLong As Long
+        Dim iFileNo As Integer
         ' The record length is taken from the structure itself, so the file layout follows
         ' Person3's field sizes.
-        x = Len(xx)
-        xm = FreeFile()
+        dataLong = Len(dat)
+        iFileNo = FreeFile()
         ' The file name is relative and lands in the current directory.
-        FileOpen(xm, "rirekikeepsx_11.setdat", OpenMode.Random, , , x)
+        FileOpen(iFileNo, "rirekikeepsx_11.setdat", OpenMode.Random, , , dataLong)
 
-        xx.ID = 1
+        dat.ID = 1
         ' Str puts a leading space before non-negative numbers, so 120 is stored as " 120".
-        xx.setNamea = Str(xp)
-        xx.setNameb = Str(yp)
-        xx.setNamec = Str(xs)
-        xx.setNamed = Str(ys)
-        xx.setNamee = Str(lvset_aa)
-        xx.setNamef = Str(jm)
-        xx.setNameg = Str(panel2_width)
-        xx.setNameh = Str(back_r)
-        xx.setNamei = Str(back_g)
-        xx.setNamej = Str(back_b)
-        xx.setNamek = Str(gline_aa)
-        xx.setNamec0 = Str(colu_0)
-        xx.setNamec1 = Str(colu_1)
-        xx.setNamec2 = Str(colu_2)
-        xx.setNamec3 = Str(colu_3)
-        xx.setNamec4 = Str(colu_4)
-        xx.setNamec5 = Str(colu_5)
-        xx.setNamec6 = Str(colu_6)
-        xx.setNamec7 = Str(colu_7)
-        xx.setNamec8 = Str(colu_8)
+        dat.setNamea = Str(xp)
+        dat.setNameb = Str(yp)
+        dat.setNamec = Str(xs)
+        dat.setNamed = Str(ys)
+        dat.setNamee = Str(lvset_aa)
+        dat.setNamef = Str(jm)
+        dat.setNameg = Str(panel2_width)
+        dat.setNameh = Str(back_r)
+        dat.setNamei = Str(back_g)
+        dat.setNamej = Str(back_b)
+        dat.setNamek = Str(gline_aa)
+        dat.setNamec0 = Str(colu_0)
+        dat.setNamec1 = Str(colu_1)
+        dat.setNamec2 = Str(colu_2)
+        dat.setNamec3 = Str(colu_3)
+        dat.setNamec4 = Str(colu_4)
+        dat.setNamec5 = Str(colu_5)
+        dat.setNamec6 = Str(colu_6)
+        dat.setNamec7 = Str(colu_7)
+        dat.setNamec8 = Str(colu_8)
         ' These slots are written with a constant, so the record keeps its full set of fields in a
         ' fixed order.
-        xx.setNamec9 = "8 "
-        xx.setNamec10 = "8 "
-        xx.setNamec11 = "8 "
-        xx.setNamec12 = "8 "
-        xx.setNamec13 = "8 "
-        xx.setNamec14 = "8 "
-        xx.setNamec15 = Str(Panel3.Width)
+        dat.setNamec9 = "8 "
+        dat.setNamec10 = "8 "
+        dat.setNamec11 = "8 "
+        dat.setNamec12 = "8 "
+        dat.setNamec13 = "8 "
+        dat.setNamec14 = "8 "
+        dat.setNamec15 = Str(Panel3.Width)
 
 
         ' Settings live in record 1 alone, and each save overwrites it.
-        FilePut(xm, xx, 1)
-        FileClose(xm)
+        FilePut(iFileNo, dat, 1)
+        FileClose(iFileNo)
 
         Cursor.Current = Cursors.Default
 
