@@ -83,8 +83,6 @@ Public Class Form1
 
         Cursor.Current = Cursors.WaitCursor
 
-        ' The random-access record length is taken from the structure, so every record written by
-        ' FilePut has the same fixed size.
         Dim PLen As Long = Len(dat)
         file = FreeFile()
         FileOpen(file, sa, OpenMode.Random, , , PLen)

@@ -3,10 +3,6 @@ Imports Microsoft.win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' A VB Dim bound is the top index, so this and every other 3001-bound array has 3002 slots, 0
-    ''' through 3001. They all share that bound, so any index valid in one is valid in the rest.
-    ''' </summary>
     Dim sa(3001) As String
     Dim sb(3001) As String
     Dim dfile_a(3001) As String
@@ -26,9 +22,6 @@ Partial Public Class Form1
     Dim dfile_o(3001) As String
     Dim dfile_p(3001) As String
     Dim dfile_q(3001) As String
-    ''' <summary>
-    ''' These four are bound at 3002, one above the others, so they have 3003 slots, 0 through 3002.
-    ''' </summary>
     Dim sort_dimaa(3002) As String
     Dim sort_dimab(3002) As String
     Dim dm_lb1_a(3002) As String
@@ -41,14 +34,8 @@ Partial Public Class Form1
     Dim dfile_kena(3001) As String
     Dim sort_aa As Integer = 0
     Dim radio_aa As Integer = 0
-    ''' <summary>
-    ''' 18 slots, indices 0 through 17.
-    ''' </summary>
     Dim dm_colum_aa(17) As Integer
     Dim err_hatusei_aa As Integer = 0
-    ''' <summary>
-    ''' At 3000 this stays inside the 0 to 3001 range of the 3001-bound arrays.
-    ''' </summary>
     Dim kensaku_max As Integer = 3000
     Dim kensaku_ing As Integer = 0
     Dim baitai_aa As Integer = 0
@@ -56,10 +43,6 @@ Partial Public Class Form1
     Dim genre_ab As Integer = 0
     Dim rpass_count As Integer = 0
     Dim rpass_qaa As Integer = 0
-    ''' <summary>
-    ''' Holds the string "0", not the number 0, so any test against it is a string comparison unless
-    ''' VB converts it implicitly.
-    ''' </summary>
     Dim err_hatusei_image_aa As String = "0"
     Dim print_type As Integer = 0
     Dim imagedisp_aa As Integer = 0
@@ -82,14 +65,11 @@ Partial Public Class Form1
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' disposing is True only on an explicit Dispose call; components is released only on that
-        ' path, never from a finalizer.
         If disposing Then
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
         End If
-        ' The base class cleanup runs last and on both paths, whether or not disposing is True.
         MyBase.Dispose(disposing)
     End Sub
 

@@ -55,8 +55,6 @@ Partial Public Class Form1
         Exit Sub
 
 errline:
-        ' End stops the application at once, with no save and no FormClosing, so any unsaved edits
-        ' are lost.
         MsgBox("エラーが発生しました、アプリケーションを終了します" & Str(Err.Number), , "エラー")
         End
 
@@ -554,8 +552,6 @@ errline:
         Dim dat As Person3
         Dim dataLong As Long
         Dim iFileNo As Integer
-        ' The record length is taken from the structure itself, so the file layout follows
-        ' Person3's field sizes.
         dataLong = Len(dat)
         iFileNo = FreeFile()
         ' The file name is relative and lands in the current directory.
@@ -687,8 +683,6 @@ errline:
         End If
 
         Cursor.Current = Cursors.WaitCursor
-        ' Process.Start opens the file or address with whatever program the system has registered
-        ' for it.
         System.Diagnostics.Process.Start(mediaplay_aa)
         Cursor.Current = Cursors.Default
         Exit Sub

@@ -207,8 +207,6 @@ Partial Public Class Form1
         Rec_len = Len(Rec2)
         FileNum = FreeFile()
 
-        ' The record length comes from Len of the Person structure, so FilePut with record number
-        ' j lands on that slot's position in the file.
         FileOpen(FileNum, dat_filename, OpenMode.Random, , , CInt(Rec_len))
 
         ' Only slots DNo to 3000 changed, so the records above DNo are left as they are in the
@@ -291,8 +289,6 @@ ERR_PROC:
 
         On Error GoTo ERR_PROC
 
-        ' MsgBox returns MsgBoxResult, where 2 is Cancel, and the form-level j is reused to hold
-        ' it.
         j = CInt(MsgBox("パスワード設定後は[鑑賞履歴_Keeper]を終了し再起動して下さい", MsgBoxStyle.OkCancel, "確認"))
         If j = MsgBoxResult.Cancel Then
             Exit Sub

@@ -94,8 +94,6 @@ ERR_Button5_Click:
 			
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 			
-			' With this record length, record j starts at byte (j-1)*gas_length+1. For example, a
-			' length of 1000 puts record 3 at byte 2001.
 			FileOpen(dirget_aa, dat_filename, OpenMode.Random, OpenAccess.Default, OpenShare.Default, gas_length)
 			' The ID and key field are kept, so the erased row still lists under the same record
 			' number.

@@ -313,8 +313,6 @@ ErrorHandler:
         ListBox1.Items.Clear()
         ListView1.Items.Clear()
 
-        ' Random mode uses fixed-length records. The record length is the size of one Person, so
-        ' record jr starts at (jr - 1) * dataLong.
         dataLong = Len(dat) '                                          構造体の全サイズを計算
 
         iFileNo = FreeFile()

@@ -5,10 +5,6 @@ Imports System.Security.Cryptography
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' String fields start as Nothing. VB's = and Len treat that as an empty string, but calling a
-    ''' String member such as Length or Trim on it throws.
-    ''' </summary>
     Private saa As String
     Private sab As String
     Private sac As String
@@ -42,10 +38,6 @@ Partial Public Class Form1
     Private file_o As String
     Private file_p As String
     Private file_q As String
-    ''' <summary>
-    ''' Integer fields start at 0 and are 32-bit. While the project keeps VB's default overflow
-    ''' checks, a sum past 2,147,483,647 raises OverflowException.
-    ''' </summary>
     Private xp As Integer
     Private yp As Integer
     Private xs As Integer
@@ -154,16 +146,8 @@ Partial Public Class Form1
     Private mediaplay_mydir As String
     Private print_a As Integer
     Private print_b As Integer
-    ''' <summary>
-    ''' Image holds unmanaged resources. When this field is given a new image, the old one stays
-    ''' held until it is disposed or finalized.
-    ''' </summary>
     Private imageFile As System.Drawing.Image
 
-    ''' <summary>
-    ''' WithEvents lets methods with a Handles clause attach to these controls. Assigning another
-    ''' object to one of these fields moves those handlers from the old object to the new one.
-    ''' </summary>
     Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
@@ -277,14 +261,8 @@ Partial Public Class Form1
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
 
-    ''' <summary>
-    ''' Windows Forms needs a single-threaded apartment for COM-based features such as the
-    ''' clipboard, drag and drop, and the open-file and print dialogs this form declares.
-    ''' </summary>
     <STAThread()> _
     Public Shared Sub Main()
-        ' My.Forms.Form1 creates the default instance on first access. Run shows it and pumps
-        ' messages until that form closes, then Main returns and the program ends.
         Application.Run(My.Forms.Form1)
     End Sub
 
